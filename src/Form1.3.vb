@@ -1,0 +1,661 @@
+Imports System.Security.Cryptography
+Imports System.IO
+Imports System.Net
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents detected As System.Windows.Forms.Label
+    Friend WithEvents total As System.Windows.Forms.Label
+    Friend WithEvents files As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents WebClient1 As System.Net.WebClient
+    Friend WithEvents Timer4 As System.Windows.Forms.Timer
+    Friend WithEvents Timer5 As System.Windows.Forms.Timer
+    Friend WithEvents Button19 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents PictureBox14 As System.Windows.Forms.PictureBox
+    Friend WithEvents OpenFileDialog2 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents ProgressBar3 As System.Windows.Forms.ProgressBar
+
+    Private Sub Button14_Click_7(sender As Object, e As EventArgs)
+    End Sub
+ 
+    Private Sub Button20_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub TabPage3_Click(sender As Object, e As EventArgs) Handles TabPage3.Click
+
+    End Sub
+
+
+    Private Sub Button22_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub Button21_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Label27_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub TabPage5_Click(sender As Object, e As EventArgs) Handles TabPage5.Click
+
+    End Sub
+
+    Private Sub Timer6_Tick_1(sender As Object, e As EventArgs)
+       
+    End Sub
+
+    Private Sub Button14_Click_8(sender As Object, e As EventArgs)
+
+
+    End Sub
+
+    Private Sub WebClient1_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WebClient1.DownloadFileCompleted
+        MsgBox("Ths virus signatures was updated.", MsgBoxStyle.Information)
+        ProgressBar3.Value = "0"
+    End Sub
+
+    Private Sub WebClient1_DownloadProgressChanged(ByVal sender As System.Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles WebClient1.DownloadProgressChanged
+        ProgressBar3.Value = e.ProgressPercentage
+    End Sub
+
+    Private Sub WebClient2_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    End Sub
+
+    Private Sub WebClient2_DownloadProgressChanged(ByVal sender As System.Object, ByVal e As System.Net.DownloadProgressChangedEventArgs)
+        
+    End Sub
+
+    Private Sub Timer2_Tick_2(sender As Object, e As EventArgs)
+       
+    End Sub
+
+    Private Sub Radiolinklabel1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Timer4.Start()
+        Timer5.Start()
+    End Sub
+
+    Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Timer4.Stop()
+        Timer5.Stop()
+
+    End Sub
+
+    Private Sub Button15_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
+        Dim versionnumber As String = ""
+
+        Try
+            versionnumber = WebClient1.DownloadString("http://updates.example/version.txt")
+            If Application.ProductVersion = versionnumber Then
+                Label8.Text = "updated"
+            Else
+                Label8.Text = "outdated"
+            End If
+        Catch ex As Exception
+            MsgBox("Check your internet connection!", MsgBoxStyle.Information)
+        End Try
+
+        If Label8.Text = "outdated" Then
+            Try
+                fechar.Text = "True"
+                Process.Start(Application.StartupPath + "\updater.exe")
+                Application.Exit()
+            Catch ex As Exception
+
+
+                MsgBox("Check your internet connection!", MsgBoxStyle.Critical)
+            End Try
+        ElseIf Label8.Text = "updated" Then
+
+            MsgBox("MalProtect is updated!", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    Private Sub Button14_Click_9(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub WebClient3_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WebClient3.DownloadFileCompleted
+
+    End Sub
+
+    Private Sub Button2_Click_1(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub Radiolinklabel1_CheckedChanged_1(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Button2_Click_2(sender As Object, e As EventArgs)
+       
+        
+    End Sub
+
+    Private Sub Button2_Click_3(sender As Object, e As EventArgs) Handles Button2.Click
+        Try
+
+            Dim Soubor As Label
+            Soubor = New Label
+            OpenFileDialog2.ShowDialog()
+            Soubor.Text = OpenFileDialog2.FileName
+            Dim readPolicy As TextBox = New TextBox
+            Dim filestream As FileStream
+            Dim data As Byte()
+
+            Dim file As String = My.Computer.FileSystem.ReadAllText("def001.dat")
+            readPolicy.Text = file.ToString()
+            Dim md5 As New MD5CryptoServiceProvider
+            filestream = New FileStream(Soubor.Text, FileMode.Open, FileAccess.Read, FileShare.Read, 8192) ' čte soubor FileStreamem)
+            md5.ComputeHash(filestream)
+            filestream.Close()
+            data = md5.Hash 'Získá hash
+            Dim sBuilder As New System.Text.StringBuilder 'Vytvoře builder
+            For Each hashByte As Byte In data
+                sBuilder.Append(String.Format("{0:X2}", hashByte))
+                ' Loop each Byte In Hash
+            Next 'Konec for each cyklu
+            If readPolicy.Text.Contains(sBuilder.ToString) Then
+                Try
+                    Kill(Soubor.Text)
+                    MsgBox("The file is not secure and was deleted!", MsgBoxStyle.Information)
+                Catch ex As Exception
+                End Try
+
+
+            Else
+                MsgBox("The file is secure.", MsgBoxStyle.Information)
+            End If
+
+        Catch ex As Exception
+            MsgBox("Error!", MsgBoxStyle.Critical)
+
+        End Try
+
+
+    End Sub
+
+    Private Sub ProgressBar1_Click(sender As Object, e As EventArgs) Handles ProgressBar1.Click
+
+    End Sub
+
+    Private Sub Button8_Click_1(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub linklabel1_Click_2(sender As Object, e As EventArgs)
+       
+    End Sub
+
+    Private Sub Button8_Click_2(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Button18_Click_3(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub PictureBox6_Click(sender As Object, e As EventArgs) Handles PictureBox6.Click
+        Form3.Show()
+    End Sub
+
+    Private Sub PictureBox7_Click(sender As Object, e As EventArgs) Handles PictureBox7.Click
+        Form8.Show()
+    End Sub
+
+    Private Sub PictureBox8_Click(sender As Object, e As EventArgs) Handles PictureBox8.Click
+        Form6.Show()
+    End Sub
+
+    Private Sub PictureBox10_Click(sender As Object, e As EventArgs) Handles PictureBox10.Click
+        Form10.Show()
+    End Sub
+
+    Private Sub PictureBox11_Click(sender As Object, e As EventArgs)
+       
+    End Sub
+
+    Private Sub PictureBox12_Click(sender As Object, e As EventArgs)
+        Form7.Show()
+    End Sub
+
+    Private Sub PictureBox9_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub linklabel1_Click_3(sender As Object, e As EventArgs)
+        Me.Hide()
+        
+    End Sub
+
+    Private Sub Form1_ParentChanged(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub Button4_Click_3(sender As Object, e As EventArgs)
+        Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    Private Sub Button7_Click_1(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Label11_Click(sender As Object, e As EventArgs) Handles Label11.Click
+
+    End Sub
+
+    Private Sub RadioButton5_CheckedChanged(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub RadioButton6_CheckedChanged(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub RadioButton4_CheckedChanged_1(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub FileKillerToolStripMenuItem_Click(sender As Object, e As EventArgs)
+
+    End Sub
+
+    Private Sub linklabel1_Click_4(sender As Object, e As EventArgs) Handles LinkLabel1.Click
+        If LinkLabel1.Text = "Pause" Then
+            Timer1.Stop()
+            PictureBox14.Visible = False
+            LinkLabel1.Text = "Resume"
+        ElseIf LinkLabel1.Text = "Resume" Then
+            Timer1.Start()
+            PictureBox14.Visible = True
+            LinkLabel1.Text = "Pause"
+        End If
+
+    End Sub
+
+    Private Sub Button4_Click_4(sender As Object, e As EventArgs) Handles Button4.Click
+        Timer1.Stop()
+        LinkLabel1.Text = "Pause"
+        LinkLabel1.Enabled = False
+        ListBox1.Items.Clear()
+        ProgressBar1.Value = "0"
+        files.Text = "0"
+        total.Text = "0"
+        detected.Text = "0"
+        TextBox1.Text = ""
+        PictureBox14.Visible = False
+        Button1.Enabled = True
+        Button19.Enabled = True
+       
+    End Sub
+
+    Private Sub PictureBox9_Click_1(sender As Object, e As EventArgs)
+        
+    End Sub
+
+    Private Sub Button7_Click_2(sender As Object, e As EventArgs)
+        Dim stra As New Label
+        stra.Text = "C:\"
+
+        For Each FileName As String In Directory.GetFiles(stra.Text, "*", SearchOption.AllDirectories) ' cyklus - vezme každý soubor v adresáři
+            Dim Soubor As New FileInfo(FileName) ' vytvoří nový soubor s cestou k FileName
+            ListBox1.Items.Add(Soubor.FullName) ' FullName - obsahuje i název složky, ve které se soubor nachází
+        Next
+
+        Timer1.Start()
+
+    End Sub
+
+    Private Sub Button7_Click_3(sender As Object, e As EventArgs)
+        Dim stra As New Label
+        stra.Text = "C:\windows"
+        files.Text = "0"
+        total.Text = "0"
+        detected.Text = "0"
+        ProgressBar1.Value = "0"
+
+        ListBox1.Items.Clear()
+
+
+        For Each FileName As String In Directory.GetFiles(stra.Text, "*", SearchOption.AllDirectories) ' cyklus - vezme každý soubor v adresáři
+            Dim Soubor As New FileInfo(FileName) ' vytvoří nový soubor s cestou k FileName
+            ListBox1.Items.Add(Soubor.FullName) ' FullName - obsahuje i název složky, ve které se soubor nachází
+        Next
+
+
+    End Sub
+
+    Private Sub RadioButton4_CheckedChanged_2(sender As Object, e As EventArgs) Handles RadioButton4.CheckedChanged
+
+    End Sub
+
+    Private Sub RadioButton5_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton5.CheckedChanged
+
+    End Sub
+
+    Private Sub RadioButton6_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton6.CheckedChanged
+
+    End Sub
+
+    Private Sub Button7_Click_4(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Sub
+
+
+    Private Sub Button13_Click_3(sender As Object, e As EventArgs) Handles Button13.Click
+    End Sub
+
+
+    Private Sub Button14_Click_10(sender As Object, e As EventArgs) Handles Button14.Click
+    End Sub
+
+    Private Sub Button18_Click_4(sender As Object, e As EventArgs)
+
+    End Sub
+
+
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs)
+        End
+    End Sub
+
+    Private Sub USBProtectionEnabledToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        
+
+    End Sub
+
+    Private Sub Timer2_Tick_3(sender As Object, e As EventArgs) Handles Timer2.Tick
+
+        Try
+            If Not ListBox1.Items.Count = 0 Then
+                ListBox1.SelectedIndex += 1
+                Kill(ListBox1.SelectedItem)
+                ListBox1.Items.Remove(ListBox1.SelectedItem)
+            Else
+                Timer1.Stop()
+                MsgBox("Threats has been removed!", MsgBoxStyle.Information)
+                Button2.Enabled = True
+                Button1.Enabled = True
+                Button4.Enabled = True
+
+
+            End If
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Sub Button18_Click_5(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim readPolicy As TextBox = New TextBox
+        readPolicy.Text = getfilenameonly((ListBox1.Text))
+
+        Dim myPath As String = Application.StartupPath + "\quarantine\" & readPolicy.Text & ".infected"
+
+        Try
+
+
+            System.IO.File.Move(ListBox1.Text, myPath)
+
+            MsgBox("Threat Was Removed Successfully!", MsgBoxStyle.Information)
+
+        Catch ex As Exception
+            MsgBox("Error!", MsgBoxStyle.Critical)
+        End Try
+
+        ListBox1.Items.Remove((ListBox1.SelectedItem))
+        My.Settings.Save()
+
+    End Sub
+
+    Private Sub Button22_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Kill(ListBox1.SelectedItem)
+            ListBox1.Items.Remove(ListBox1.SelectedItem)
+
+
+            MsgBox("Threat Was Removed Successfully!", MsgBoxStyle.Information)
+
+
+        Catch ex As Exception
+
+        End Try
+
+
+
+    End Sub
+
+    Private Sub Button21_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Button2.Enabled = False
+        Button1.Enabled = False
+        Button4.Enabled = False
+        Timer1.Start()
+
+
+    End Sub
+
+    Private Sub Button20_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        
+
+    End Sub
+
+
+    Private Sub Button18_Click_6(sender As Object, e As EventArgs) Handles Button18.Click
+        Dim versionnumber As String = ""
+
+        Try
+            versionnumber = WebClient1.DownloadString("http://updates.example/version.txt")
+            If Application.ProductVersion = versionnumber Then
+                Label8.Text = "updated"
+            Else
+                Label8.Text = "outdated"
+            End If
+        Catch ex As Exception
+            MsgBox("Check your internet connection!", MsgBoxStyle.Information)
+        End Try
+
+        If Label8.Text = "outdated" Then
+            Try
+                fechar.Text = "True"
+                Process.Start(Application.StartupPath + "\updater.exe")
+                Application.Exit()
+            Catch ex As Exception
+
+
+                MsgBox("Check your internet connection!", MsgBoxStyle.Critical)
+            End Try
+        ElseIf Label8.Text = "updated" Then
+
+            MsgBox("MalProtect is updated!", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    Private Sub RealtimeProtectionEnabledToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        
+
+    End Sub
+
+    Private Sub PictureBox11_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        
+    End Sub
+
+    Private Sub Button20_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        
+    End Sub
+
+    Private Sub Button21_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
+        Button21.Enabled = False
+
+        LinkLabel2.Enabled = False
+        Label32.Visible = False
+
+
+        Timer1.Stop()
+        LinkLabel1.Text = "Pause"
+        LinkLabel1.Enabled = False
+        ListBox1.Items.Clear()
+        ProgressBar1.Value = "0"
+        files.Text = "0"
+        total.Text = "0"
+        detected.Text = "0"
+        TextBox1.Text = ""
+        PictureBox14.Visible = False
+        Button1.Enabled = True
+        Button19.Enabled = True
+    End Sub
+
+    Private Sub Button22_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
+        If System.IO.File.Exists("def001.dat") Then
+            My.Computer.FileSystem.DeleteFile("def001.dat", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+        End If
+        My.Computer.Network.DownloadFile("http://definitions.example/def001.dat", "def001.dat")
+        MsgBox("Updated succesfuly!")
+
+    End Sub
+
+    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
+        Clipboard.Clear()
+        Clipboard.SetText(ListBox3.SelectedItem)
+
+    End Sub
+
+    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
+        TextBox7.Text = "http://www.google.pl/search?q=" & ListBox3.SelectedItem
+        Process.Start(TextBox7.Text)
+    End Sub
+
+    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
+        Process.Start("explorer.exe", "/e,/select,""" & CStr(ListBox3.SelectedItem) & """")
+    End Sub
+
+    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
+
+        Try
+            Kill(ListBox3.SelectedItem)
+            ListBox3.Items.Remove(ListBox3.SelectedItem)
+
+
+            MsgBox("The threat has been removed!", MsgBoxStyle.Information)
+
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub ListBox5_SelectedIndexChanged(sender As Object, e As EventArgs)
+    End Sub
+
+    Private Sub Button20_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
+        CheckBox1.Visible = True
+        CheckBox2.Visible = True
+        Button27.Visible = False
+        ProgressBar1.Visible = False
+
+        Label33.Visible = False
+        Label32.Visible = False
+        LinkLabel1.Visible = False
+        LinkLabel2.Visible = False
+        ListBox3.Visible = False
+        Button26.Visible = False
+        Button23.Visible = False
+        Button24.Visible = False
+        Button25.Visible = False
+
+        Button22.Visible = False
+        Button19.Visible = False
+        Button1.Visible = False
+        Button21.Visible = False
+        Button19.Visible = False
+        Button20.Visible = False
+        Button28.Visible = True
+
+    End Sub
+
+    Private Sub LinkLabel1_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+
+    End Sub
+
+    Private Sub LinkLabel2_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+        Button21.Enabled = False
+
+        LinkLabel1.Enabled = False
+        LinkLabel2.Enabled = False
+        Label32.Visible = False
+
+
+        Timer1.Stop()
+        LinkLabel1.Text = "Pause"
+        LinkLabel1.Enabled = False
+        ListBox1.Items.Clear()
+        ProgressBar1.Value = "0"
+        files.Text = "0"
+        total.Text = "0"
+        detected.Text = "0"
+        TextBox1.Text = ""
+        PictureBox14.Visible = False
+        Button1.Enabled = True
+        Button19.Enabled = True
+    End Sub
+
+    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
+        Form9.Timer1.Start()
+    End Sub
+
+    Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
+        Label32.Visible = False
+        CheckBox1.Visible = False
+        CheckBox2.Visible = False
+        Button28.Visible = False
+        Button27.Visible = True
+        ProgressBar1.Visible = True
+        If Button1.Enabled = False Then
+            Label32.Visible = True
+        Else
+            Label32.Visible = False
+
+        End If
+        Label33.Visible = True
+        LinkLabel1.Visible = True
+        LinkLabel2.Visible = True
+        ListBox3.Visible = True
+        Button26.Visible = True
+        Button23.Visible = True
+        Button24.Visible = True
+        Button25.Visible = True
+        Button22.Visible = True
+        Button19.Visible = True
+        Button1.Visible = True
+        Button21.Visible = True
+        Button19.Visible = True
+        Button20.Visible = True
+    End Sub
+
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
+        If CheckBox1.Checked = True Then
+            My.Settings.heur = "true"
+            My.Settings.Save()
+        End If
+        If CheckBox1.Checked = False Then
+            My.Settings.heur = "false"
+            My.Settings.Save()
+
+
+        End If
+    End Sub
+
+
+    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If CheckBox2.Checked = True Then
+            My.Settings.definitions = "true"
+            My.Settings.Save()
+        End If
+        If CheckBox2.Checked = False Then
+            My.Settings.definitions = "false"
+            My.Settings.Save()
+
+        End If
+    End Sub
+
+
+End Class
