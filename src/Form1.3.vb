@@ -408,6 +408,10 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Function getfilenameonly(ByVal path As String) As String
+        Return System.IO.Path.GetFileName(path)
+    End Function
+
     Private Sub Button22_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Kill(ListBox1.SelectedItem)
