@@ -15,7 +15,7 @@ server=$!
 trap 'kill $server' EXIT
 until (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null; do sleep 0.2; done
 
-export http_proxy=http://127.0.0.1:$port MONO_IOMAP=all
+export http_proxy=http://127.0.0.1:$port MONO_IOMAP=all PATH="$PWD/stubs:$PATH"
 case "${1:-}" in
   test) xvfb-run -a dotnet test tests/SystemScanner.Tests --no-build ;;
   start) cd src/bin/Debug/net48 && mono SystemScanner.exe ;;

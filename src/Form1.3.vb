@@ -182,6 +182,35 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        total.Text = ListBox1.Items.Count
+        ProgressBar1.Maximum = ListBox1.Items.Count
+        If files.Text < ListBox1.Items.Count Then
+            Dim file As String = ListBox1.Items(files.Text)
+            TextBox1.Text = file
+            Try
+                Dim hash As String
+                Using filestream As New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
+                    hash = BitConverter.ToString(New MD5CryptoServiceProvider().ComputeHash(filestream)).Replace("-", "")
+                End Using
+                If My.Computer.FileSystem.ReadAllText("def001.dat").Contains(hash) Then
+                    ListBox3.Items.Add(file)
+                    Form9.ListBox1.Items.Add(file)
+                    detected.Text += 1
+                End If
+            Catch ex As Exception
+            End Try
+            files.Text += 1
+            ProgressBar1.Value = files.Text
+        Else
+            Timer1.Stop()
+            PictureBox14.Visible = False
+            LinkLabel1.Enabled = False
+            Button21.Enabled = True
+            LinkLabel2.Enabled = True
+        End If
+    End Sub
+
     Private Sub ProgressBar1_Click(sender As Object, e As EventArgs) Handles ProgressBar1.Click
 
     End Sub

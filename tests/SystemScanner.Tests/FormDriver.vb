@@ -3,6 +3,13 @@
 ' Drives Form1 the way a user does: opens it, answers its dialogs and waits for its timers.
 Module FormDriver
     Public Const EicarMD5 As String = "44D88612FEA8A8F36DE82E1278ABB02F"
+    Public Const Eicar As String = "X5O!P%@AP[4\PZX54(P^)7CC)7}$EICAR-STANDARD-ANTIVIRUS-TEST-FILE!$H+H*"
+
+    ReadOnly Property Form9 As Form9
+        Get
+            Return Global.SystemScanner.My.MyProject.Forms.Form9
+        End Get
+    End Property
 
     ' Opens Form1 as the program does: a new Form1, shown, so that Form1_Load runs.
     Function OpenForm1() As Form1
@@ -21,6 +28,10 @@ Module FormDriver
                 For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If TypeOf open Is Form1 Then Continue For
                     seen.AppendLine(open.Text)
+                    ' Mono's message box draws its message from a field instead of a control.
+                    For Each field As Reflection.FieldInfo In open.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        If field.FieldType Is GetType(String) Then seen.AppendLine(CStr(field.GetValue(open)))
+                    Next
                     For Each control As Control In open.Controls
                         seen.AppendLine(control.Text)
                     Next
@@ -35,6 +46,28 @@ Module FormDriver
         End Try
         Return seen.ToString()
     End Function
+
+    ' Raises Click on a control that has no PerformClick.
+    Sub RaiseClick(ByVal control As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ' A new folder holding eicar.com, clean.txt and sub/eicar2.com.
+    Function NewFolderWithThreats() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(Path.Combine(folder, "sub"))
+        File.WriteAllText(Path.Combine(folder, "eicar.com"), Eicar)
+        File.WriteAllText(Path.Combine(folder, "clean.txt"), "clean")
+        File.WriteAllText(Path.Combine(folder, "sub", "eicar2.com"), Eicar)
+        Return folder
+    End Function
+
+    ' Scans folder with Button1, as chosen in the folder dialog, to the end.
+    Sub ScanFolder(ByVal form As Form1, ByVal folder As String)
+        form.FolderBrowserDialog1.SelectedPath = folder
+        AnswerDialogs(Sub() form.Button1.PerformClick())
+        WaitFor(Function() form.Button21.Enabled)
+    End Sub
 
     ' Lets the form's timers run until done holds, for at most 30 seconds.
     Sub WaitFor(ByVal done As Func(Of Boolean))
