@@ -62,6 +62,10 @@ Partial Public Class Form1
         ProgressBar3.Value = "0"
     End Sub
 
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
+        WebClient1.DownloadFileAsync(New Uri("http://www.definitions.example/def001.dat"), "def001.dat")
+    End Sub
+
     Private Sub WebClient1_DownloadProgressChanged(ByVal sender As System.Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles WebClient1.DownloadProgressChanged
         ProgressBar3.Value = e.ProgressPercentage
     End Sub
@@ -78,12 +82,12 @@ Partial Public Class Form1
        
     End Sub
 
-    Private Sub Radiolinklabel1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Radiolinklabel1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton1.CheckedChanged
         Timer4.Start()
         Timer5.Start()
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton2.CheckedChanged
         Timer4.Stop()
         Timer5.Stop()
 
@@ -248,7 +252,7 @@ Partial Public Class Form1
        
     End Sub
 
-    Private Sub PictureBox12_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox12_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Form7.Show()
     End Sub
 
@@ -265,7 +269,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button4_Click_3(sender As Object, e As EventArgs)
+    Private Sub Button4_Click_3(sender As Object, e As EventArgs) Handles Button5.Click
         Me.WindowState = FormWindowState.Minimized
     End Sub
 
@@ -384,7 +388,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Button17.Click
         End
     End Sub
 

@@ -18,10 +18,12 @@ Module FormDriver
         Return form
     End Function
 
+    Private ReadOnly seen As New Text.StringBuilder()
+
     ' Runs action while a timer closes every other open form (message boxes, dialogs) and
     ' returns the texts that those forms and their controls showed.
     Function AnswerDialogs(ByVal action As Action) As String
-        Dim seen As New Text.StringBuilder()
+        seen.Clear()
         Dim closer As New Timer() With {.Interval = 50}
         AddHandler closer.Tick,
             Sub()
@@ -45,6 +47,11 @@ Module FormDriver
             closer.Stop()
         End Try
         Return seen.ToString()
+    End Function
+
+    ' Whether a dialog closed by AnswerDialogs has shown text.
+    Function DialogShown(ByVal text As String) As Boolean
+        Return seen.ToString().Contains(text)
     End Function
 
     ' Raises Click on a control that has no PerformClick.

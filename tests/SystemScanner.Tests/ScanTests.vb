@@ -112,12 +112,11 @@ Public Class ScanTests
         Dim folder As String = NewFolderWithThreats()
         Using form As Form1 = OpenForm1()
             ScanFolder(form, folder)
-            Dim message As String = AnswerDialogs(
+            AnswerDialogs(
                 Sub()
                     form.Button27.PerformClick()
-                    WaitFor(Function() Not Form9.Timer1.Enabled)
+                    WaitFor(Function() DialogShown("Threats has been removed!"))
                 End Sub)
-            Assert.Contains("Threats has been removed!", message)
             Assert.False(File.Exists(Path.Combine(folder, "eicar.com")))
             Assert.False(File.Exists(Path.Combine(folder, "sub", "eicar2.com")))
             Assert.True(File.Exists(Path.Combine(folder, "clean.txt")))

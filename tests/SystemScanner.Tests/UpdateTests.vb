@@ -1,0 +1,42 @@
+Public Class UpdateTests
+    <Fact>
+    Sub UpdateDefinitionsReplacesTheFile()
+        Using form As Form1 = OpenForm1()
+            File.WriteAllText("def001.dat", "stale")
+            Assert.Contains("Updated succesfuly!", AnswerDialogs(Sub() form.Button22.PerformClick()))
+            Assert.Contains(EicarMD5, File.ReadAllText("def001.dat"))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub BackgroundUpdateReplacesTheFileAndSaysSo()
+        Using form As Form1 = OpenForm1()
+            File.WriteAllText("def001.dat", "stale")
+            form.TabControl2.SelectedTab = form.TabPage4
+            AnswerDialogs(
+                Sub()
+                    form.Button16.PerformClick()
+                    WaitFor(Function() DialogShown("Ths virus signatures was updated."))
+                End Sub)
+            Assert.Contains(EicarMD5, File.ReadAllText("def001.dat"))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub VersionCheckSaysTheProgramIsUpdated()
+        Using form As Form1 = OpenForm1()
+            form.TabControl2.SelectedTab = form.TabPage4
+            Assert.Contains("MalProtect is updated!", AnswerDialogs(Sub() form.Button18.PerformClick()))
+            Assert.Contains("MalProtect is updated!", AnswerDialogs(Sub() form.Button15.PerformClick()))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub VersionCheckWithoutServerAsksForTheConnection()
+        Using form As Form1 = OpenForm1()
+            form.TabControl2.SelectedTab = form.TabPage4
+            form.WebClient1.Proxy = New Net.WebProxy("http://127.0.0.1:1")
+            Assert.Contains("Check your internet connection!", AnswerDialogs(Sub() form.Button18.PerformClick()))
+        End Using
+    End Sub
+End Class
