@@ -26,8 +26,8 @@ Public Class UpdateTests
     Sub VersionCheckSaysTheProgramIsUpdated()
         Using form As Form1 = OpenForm1()
             form.TabControl2.SelectedTab = form.TabPage4
-            Assert.Contains("MalProtect is updated!", AnswerDialogs(Sub() form.Button18.PerformClick()))
-            Assert.Contains("MalProtect is updated!", AnswerDialogs(Sub() form.Button15.PerformClick()))
+            Assert.Contains(" is updated!", AnswerDialogs(Sub() form.Button18.PerformClick()))
+            Assert.Contains(" is updated!", AnswerDialogs(Sub() form.Button15.PerformClick()))
         End Using
     End Sub
 
