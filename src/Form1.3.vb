@@ -58,12 +58,17 @@ Partial Public Class Form1
     End Sub
 
     Private Sub WebClient1_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WebClient1.DownloadFileCompleted
-        MsgBox("Ths virus signatures was updated.", MsgBoxStyle.Information)
+        If e.Error Is Nothing Then
+            System.IO.File.Copy("def001.new", "def001.dat", True)
+            MsgBox("Ths virus signatures was updated.", MsgBoxStyle.Information)
+        Else
+            MsgBox("Check your internet connection!", MsgBoxStyle.Critical)
+        End If
         ProgressBar3.Value = "0"
     End Sub
 
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
-        WebClient1.DownloadFileAsync(New Uri("http://www.definitions.example/def001.dat"), "def001.dat")
+        WebClient1.DownloadFileAsync(New Uri("http://www.definitions.example/def001.dat"), "def001.new")
     End Sub
 
     Private Sub WebClient1_DownloadProgressChanged(ByVal sender As System.Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles WebClient1.DownloadProgressChanged
@@ -542,11 +547,16 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button22_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
-        If System.IO.File.Exists("def001.dat") Then
-            My.Computer.FileSystem.DeleteFile("def001.dat", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
-        End If
-        My.Computer.Network.DownloadFile("http://definitions.example/def001.dat", "def001.dat")
-        MsgBox("Updated succesfuly!")
+        Try
+            My.Computer.Network.DownloadFile("http://definitions.example/def001.dat", "def001.new", "", "", False, 100000, True)
+            If System.IO.File.Exists("def001.dat") Then
+                My.Computer.FileSystem.DeleteFile("def001.dat", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+            End If
+            System.IO.File.Move("def001.new", "def001.dat")
+            MsgBox("Updated succesfuly!")
+        Catch ex As Exception
+            MsgBox("Check your internet connection!", MsgBoxStyle.Critical)
+        End Try
 
     End Sub
 

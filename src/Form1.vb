@@ -74,13 +74,16 @@ Partial Public Class Form1
         If My.Settings.heur = "false" Then CheckBox1.Checked = False
         If My.Settings.definitions = "false" Then CheckBox2.Checked = False
 
-        If System.IO.File.Exists("def001.dat") Then
-            My.Computer.FileSystem.DeleteFile("def001.dat", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+        Try
+            My.Computer.Network.DownloadFile("http://www.definitions.example/def001.dat", "def001.new", "", "", False, 100000, True)
+            If System.IO.File.Exists("def001.dat") Then
+                My.Computer.FileSystem.DeleteFile("def001.dat", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
 
-        End If
-
-
-        My.Computer.Network.DownloadFile("http://www.definitions.example/def001.dat", "def001.dat")
+            End If
+            System.IO.File.Move("def001.new", "def001.dat")
+        Catch ex As Exception
+            MsgBox("Check your internet connection!", MsgBoxStyle.Information)
+        End Try
 
     End Sub
 

@@ -76,6 +76,17 @@ Module FormDriver
         WaitFor(Function() form.Button21.Enabled)
     End Sub
 
+    ' Runs action with the servers out of reach: every request goes through a closed loopback port.
+    Sub Offline(ByVal action As Action)
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Try
+            action()
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
+    End Sub
+
     ' Lets the form's timers run until done holds, for at most 30 seconds.
     Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim deadline As Date = Now.AddSeconds(30)

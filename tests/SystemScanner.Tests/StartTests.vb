@@ -22,6 +22,15 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Sub StartWithoutServerKeepsTheOldDefinitions()
+        File.WriteAllText("def001.dat", EicarMD5)
+        Dim form As Form1 = Nothing
+        Offline(Sub() Assert.Contains("Check your internet connection!", AnswerDialogs(Sub() form = OpenForm1())))
+        form.Dispose()
+        Assert.Equal(EicarMD5, File.ReadAllText("def001.dat"))
+    End Sub
+
+    <Fact>
     Sub SettingsPanelSwapsAndSavesEachBox()
         Using form As Form1 = OpenForm1()
             form.Button20.PerformClick()

@@ -23,6 +23,26 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
+    Sub UpdateWithoutServerKeepsTheDefinitions()
+        Using form As Form1 = OpenForm1()
+            File.WriteAllText("def001.dat", EicarMD5)
+            Offline(
+                Sub()
+                    Assert.Contains("Check your internet connection!", AnswerDialogs(Sub() form.Button22.PerformClick()))
+                    Assert.Equal(EicarMD5, File.ReadAllText("def001.dat"))
+                    form.TabControl2.SelectedTab = form.TabPage4
+                    AnswerDialogs(
+                        Sub()
+                            form.Button16.PerformClick()
+                            WaitFor(Function() DialogShown("Check your internet connection!") OrElse DialogShown("Ths virus signatures was updated."))
+                        End Sub)
+                End Sub)
+            Assert.True(DialogShown("Check your internet connection!"))
+            Assert.Equal(EicarMD5, File.ReadAllText("def001.dat"))
+        End Using
+    End Sub
+
+    <Fact>
     Sub VersionCheckSaysTheProgramIsUpdated()
         Using form As Form1 = OpenForm1()
             form.TabControl2.SelectedTab = form.TabPage4
