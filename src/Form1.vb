@@ -101,7 +101,12 @@ Partial Public Class Form1
         Button1.Enabled = False
         Button19.Enabled = False
 
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.Cancel Then
+            Label32.Visible = False
+            Button1.Enabled = True
+            Button19.Enabled = True
+            Exit Sub
+        End If
         Try
             Dim fileList As String() = IO.Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
             For Each filr As String In fileList
@@ -111,13 +116,17 @@ Partial Public Class Form1
             Dim Subfolders As String() = IO.Directory.GetDirectories(FolderBrowserDialog1.SelectedPath)
 
             For Each folders As String In Subfolders
-                Dim filesInSubfolder As String() = IO.Directory.GetFiles(folders)
-                For Each fil As String In filesInSubfolder
-                    ListBox1.Items.Add(fil)
-                Next fil
+                Try
+                    Dim filesInSubfolder As String() = IO.Directory.GetFiles(folders, "*", IO.SearchOption.AllDirectories)
+                    For Each fil As String In filesInSubfolder
+                        ListBox1.Items.Add(fil)
+                    Next fil
+                Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical)
+                End Try
             Next folders
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
         Timer1.Start()

@@ -20,7 +20,7 @@ Module FormDriver
 
     Private ReadOnly seen As New Text.StringBuilder()
 
-    ' Runs action while a timer closes every other open form (message boxes, dialogs) and
+    ' Runs action while a timer answers OK to every other open form (message boxes, dialogs) and
     ' returns the texts that those forms and their controls showed.
     Function AnswerDialogs(ByVal action As Action) As String
         seen.Clear()
@@ -37,7 +37,7 @@ Module FormDriver
                     For Each control As Control In open.Controls
                         seen.AppendLine(control.Text)
                     Next
-                    open.Close()
+                    open.DialogResult = DialogResult.OK
                 Next
             End Sub
         closer.Start()

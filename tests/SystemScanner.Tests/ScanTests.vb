@@ -2,24 +2,28 @@ Public Class ScanTests
     <Fact>
     Sub FolderScanFindsThreatsInTheFolderAndItsSubfolders()
         Dim folder As String = NewFolderWithThreats()
+        Directory.CreateDirectory(Path.Combine(folder, "sub", "deeper"))
+        File.WriteAllText(Path.Combine(folder, "sub", "deeper", "eicar3.com"), Eicar)
         Using form As Form1 = OpenForm1()
             ScanFolder(form, folder)
-            Dim found As String() = {Path.Combine(folder, "eicar.com"), Path.Combine(folder, "sub", "eicar2.com")}
+            Dim found As String() = {Path.Combine(folder, "eicar.com"), Path.Combine(folder, "sub", "eicar2.com"), Path.Combine(folder, "sub", "deeper", "eicar3.com")}
             Assert.Equal(found, form.ListBox3.Items.Cast(Of String)().OrderBy(Function(f) f.Length))
             Assert.Equal(found, Form9.ListBox1.Items.Cast(Of String)().OrderBy(Function(f) f.Length))
-            Assert.Equal("2", form.detected.Text)
-            Assert.Equal("3", form.files.Text)
-            Assert.Equal("3", form.total.Text)
-            Assert.Equal(3, form.ProgressBar1.Value)
+            Assert.Equal("3", form.detected.Text)
+            Assert.Equal("4", form.files.Text)
+            Assert.Equal("4", form.total.Text)
+            Assert.Equal(4, form.ProgressBar1.Value)
             Assert.True(form.LinkLabel2.Enabled)
             Assert.False(form.LinkLabel1.Enabled)
         End Using
     End Sub
 
     <Fact>
-    Sub ScanOfAMissingFolderEndsAtOnce()
+    Sub ScanOfAMissingFolderSaysSoAndEndsAtOnce()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         Using form As Form1 = OpenForm1()
-            ScanFolder(form, Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString()))
+            ScanFolder(form, folder)
+            Assert.True(DialogShown(folder))
             Assert.Empty(form.ListBox3.Items)
             Assert.Equal("0", form.files.Text)
         End Using
