@@ -24,7 +24,7 @@ Partial Public Class Form1
         ' them back on.
         Button1.Enabled = False
         Button19.Enabled = False
-        FolderBrowserDialog1.SelectedPath = 33
+        FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Cookies)
         ' Every root folder gets its own Try. A missing drive, a missing folder or a denied folder
         ' then skips only that root, and the rest still run. Exceptions are swallowed, so the user
         ' sees no error.
@@ -440,7 +440,7 @@ Partial Public Class Form1
         Catch ex As Exception
 
         End Try
-        FolderBrowserDialog1.SelectedPath = 26
+        FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
         Try
             For Each foundFile As String In System.IO.Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
                 ListBox1.Items.Add(foundFile)
@@ -456,7 +456,7 @@ Partial Public Class Form1
         Catch ex As Exception
 
         End Try
-        FolderBrowserDialog1.SelectedPath = 35
+        FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
         Try
             For Each foundFile As String In System.IO.Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
                 ListBox1.Items.Add(foundFile)
@@ -471,7 +471,7 @@ Partial Public Class Form1
         Catch ex As Exception
 
         End Try
-        FolderBrowserDialog1.SelectedPath = 28
+        FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         Try
             For Each foundFile As String In System.IO.Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
                 ListBox1.Items.Add(foundFile)
@@ -486,7 +486,7 @@ Partial Public Class Form1
         Catch ex As Exception
 
         End Try
-        FolderBrowserDialog1.SelectedPath = 34
+        FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.History)
         Try
             For Each foundFile As String In System.IO.Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
                 ListBox1.Items.Add(foundFile)

@@ -87,9 +87,10 @@ Module FormDriver
         End Try
     End Sub
 
-    ' Lets the form's timers run until done holds, for at most 30 seconds.
+    ' Lets the form's timers run until done holds, for at most two minutes (a system scan
+    ' checks the files of /usr/share and of its subfolders here).
     Sub WaitFor(ByVal done As Func(Of Boolean))
-        Dim deadline As Date = Now.AddSeconds(30)
+        Dim deadline As Date = Now.AddSeconds(120)
         Do Until done() OrElse Now > deadline
             Application.DoEvents()
             Threading.Thread.Sleep(5)

@@ -32,15 +32,20 @@ Public Class ScanTests
     <Fact>
     Sub SystemScanFindsAThreatInApplicationData()
         Dim threat As String = Path.Combine(FileIO.SpecialDirectories.CurrentUserApplicationData, "eicar.com")
+        Dim local As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "eicar.com")
+        Directory.CreateDirectory(Path.GetDirectoryName(local))
         File.WriteAllText(threat, Eicar)
+        File.WriteAllText(local, Eicar)
         Try
             Using form As Form1 = OpenForm1()
                 form.Button19.PerformClick()
                 WaitFor(Function() form.Button21.Enabled)
                 Assert.Contains(threat, form.ListBox3.Items.Cast(Of String)())
+                Assert.Contains(local, form.ListBox3.Items.Cast(Of String)())
             End Using
         Finally
             File.Delete(threat)
+            File.Delete(local)
         End Try
     End Sub
 
