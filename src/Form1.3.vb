@@ -176,6 +176,7 @@ Partial Public Class Form1
                     Kill(Soubor.Text)
                     MsgBox("The file is not secure and was deleted!", MsgBoxStyle.Information)
                 Catch ex As Exception
+                    MsgBox("The file is not secure and could not be deleted!", MsgBoxStyle.Critical)
                 End Try
 
 
@@ -410,7 +411,7 @@ Partial Public Class Form1
                 Kill(ListBox1.SelectedItem)
                 ListBox1.Items.Remove(ListBox1.SelectedItem)
             Else
-                Timer1.Stop()
+                Timer2.Stop()
                 MsgBox("Threats has been removed!", MsgBoxStyle.Information)
                 Button2.Enabled = True
                 Button1.Enabled = True
@@ -419,7 +420,8 @@ Partial Public Class Form1
 
             End If
         Catch ex As Exception
-
+            MsgBox("The threat could not be removed: " & ListBox1.SelectedItem, MsgBoxStyle.Critical)
+            ListBox1.Items.Remove(ListBox1.SelectedItem)
         End Try
 
     End Sub
@@ -562,7 +564,7 @@ Partial Public Class Form1
 
     Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         Clipboard.Clear()
-        Clipboard.SetText(ListBox3.SelectedItem)
+        If ListBox3.SelectedItem IsNot Nothing Then Clipboard.SetText(ListBox3.SelectedItem)
 
     End Sub
 
@@ -586,7 +588,7 @@ Partial Public Class Form1
 
 
         Catch ex As Exception
-
+            MsgBox("The threat could not be removed!", MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -8,6 +8,7 @@ Public Class Form9
             Try
                 Kill(ListBox1.Items(0))
             Catch ex As Exception
+                MsgBox("The threat could not be removed: " & ListBox1.Items(0), MsgBoxStyle.Critical)
             End Try
             ListBox1.Items.RemoveAt(0)
         End If

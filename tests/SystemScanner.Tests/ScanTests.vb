@@ -90,6 +90,10 @@ Public Class ScanTests
             form.OpenFileDialog2.FileName = Path.Combine(folder, "eicar.com")
             Assert.Contains("The file is not secure and was deleted!", AnswerDialogs(Sub() form.Button2.PerformClick()))
             Assert.False(File.Exists(form.OpenFileDialog2.FileName))
+            ' Visual Basic's Kill leaves a hidden file in place.
+            form.OpenFileDialog2.FileName = Path.Combine(folder, ".hidden.com")
+            File.WriteAllText(form.OpenFileDialog2.FileName, Eicar)
+            Assert.Contains("The file is not secure and could not be deleted!", AnswerDialogs(Sub() form.Button2.PerformClick()))
             form.OpenFileDialog2.FileName = Path.Combine(folder, "clean.txt")
             Assert.Contains("The file is secure.", AnswerDialogs(Sub() form.Button2.PerformClick()))
             form.OpenFileDialog2.FileName = ""
@@ -113,12 +117,16 @@ Public Class ScanTests
             Assert.Contains("The threat has been removed!", AnswerDialogs(Sub() form.Button26.PerformClick()))
             Assert.False(File.Exists(threat))
             Assert.DoesNotContain(threat, form.ListBox3.Items.Cast(Of String)())
+            form.ListBox3.SelectedIndex = -1
+            form.Button23.PerformClick()
         End Using
     End Sub
 
     <Fact>
     Sub RemoveAllThreatsDeletesEveryDetection()
         Dim folder As String = NewFolderWithThreats()
+        Dim hidden As String = Path.Combine(folder, ".hidden.com")
+        File.WriteAllText(hidden, Eicar)
         Using form As Form1 = OpenForm1()
             ScanFolder(form, folder)
             AnswerDialogs(
@@ -126,6 +134,7 @@ Public Class ScanTests
                     form.Button27.PerformClick()
                     WaitFor(Function() DialogShown("Threats has been removed!"))
                 End Sub)
+            Assert.True(DialogShown("The threat could not be removed: " & hidden))
             Assert.False(File.Exists(Path.Combine(folder, "eicar.com")))
             Assert.False(File.Exists(Path.Combine(folder, "sub", "eicar2.com")))
             Assert.True(File.Exists(Path.Combine(folder, "clean.txt")))
