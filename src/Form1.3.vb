@@ -109,6 +109,7 @@ Partial Public Class Form1
                 Label8.Text = "outdated"
             End If
         Catch ex As Exception
+            Label8.Text = ""
             MsgBox("Check your internet connection!", MsgBoxStyle.Information)
         End Try
 
@@ -495,6 +496,7 @@ Partial Public Class Form1
                 Label8.Text = "outdated"
             End If
         Catch ex As Exception
+            Label8.Text = ""
             MsgBox("Check your internet connection!", MsgBoxStyle.Information)
         End Try
 

@@ -55,8 +55,11 @@ Public Class UpdateTests
     Sub VersionCheckWithoutServerAsksForTheConnection()
         Using form As Form1 = OpenForm1()
             form.TabControl2.SelectedTab = form.TabPage4
+            AnswerDialogs(Sub() form.Button18.PerformClick())
             form.WebClient1.Proxy = New Net.WebProxy("http://127.0.0.1:1")
-            Assert.Contains("Check your internet connection!", AnswerDialogs(Sub() form.Button18.PerformClick()))
+            Dim said As String = AnswerDialogs(Sub() form.Button18.PerformClick())
+            Assert.Contains("Check your internet connection!", said)
+            Assert.DoesNotContain(" is updated!", said)
         End Using
     End Sub
 End Class
