@@ -87,12 +87,12 @@ Partial Public Class Form1
        
     End Sub
 
-    Private Sub Radiolinklabel1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton1.CheckedChanged
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton1.CheckedChanged
         Timer4.Start()
         Timer5.Start()
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton2.CheckedChanged
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton2.CheckedChanged
         Timer4.Stop()
         Timer5.Stop()
 
@@ -141,7 +141,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Radiolinklabel1_CheckedChanged_1(sender As Object, e As EventArgs)
+    Private Sub RadioButton1_CheckedChanged_1(sender As Object, e As EventArgs)
     End Sub
 
     Private Sub Button2_Click_2(sender As Object, e As EventArgs)
@@ -229,7 +229,7 @@ Partial Public Class Form1
     Private Sub Button8_Click_1(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub linklabel1_Click_2(sender As Object, e As EventArgs)
+    Private Sub LinkLabel1_Click_2(sender As Object, e As EventArgs)
        
     End Sub
 
@@ -259,7 +259,7 @@ Partial Public Class Form1
        
     End Sub
 
-    Private Sub PictureBox12_Click(sender As Object, e As EventArgs) Handles Button6.Click
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Form7.Show()
     End Sub
 
@@ -267,7 +267,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub linklabel1_Click_3(sender As Object, e As EventArgs)
+    Private Sub LinkLabel1_Click_3(sender As Object, e As EventArgs)
         Me.Hide()
         
     End Sub
@@ -276,7 +276,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button4_Click_3(sender As Object, e As EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Me.WindowState = FormWindowState.Minimized
     End Sub
 
@@ -302,7 +302,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub linklabel1_Click_4(sender As Object, e As EventArgs) Handles LinkLabel1.Click
+    Private Sub LinkLabel1_Click_4(sender As Object, e As EventArgs) Handles LinkLabel1.Click
         If LinkLabel1.Text = "Pause" Then
             Timer1.Stop()
             PictureBox14.Visible = False
@@ -395,7 +395,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Button17.Click
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         End
     End Sub
 
