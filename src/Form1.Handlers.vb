@@ -152,18 +152,14 @@ Partial Public Class Form1
     Private Sub Button2_Click_3(sender As Object, e As EventArgs) Handles Button2.Click
         Try
 
-            Dim Soubor As Label
-            Soubor = New Label
             OpenFileDialog2.ShowDialog()
-            Soubor.Text = OpenFileDialog2.FileName
-            Dim readPolicy As TextBox = New TextBox
+            Dim Soubor As String = OpenFileDialog2.FileName
             Dim filestream As FileStream
             Dim data As Byte()
 
-            Dim file As String = My.Computer.FileSystem.ReadAllText("def001.dat")
-            readPolicy.Text = file.ToString()
+            Dim definitions As String = My.Computer.FileSystem.ReadAllText("def001.dat")
             Dim md5 As New MD5CryptoServiceProvider
-            filestream = New FileStream(Soubor.Text, FileMode.Open, FileAccess.Read, FileShare.Read, 8192) ' čte soubor FileStreamem)
+            filestream = New FileStream(Soubor, FileMode.Open, FileAccess.Read, FileShare.Read, 8192) ' čte soubor FileStreamem)
             md5.ComputeHash(filestream)
             filestream.Close()
             data = md5.Hash 'Získá hash
@@ -172,9 +168,9 @@ Partial Public Class Form1
                 sBuilder.Append(String.Format("{0:X2}", hashByte))
                 ' Loop each Byte In Hash
             Next 'Konec for each cyklu
-            If readPolicy.Text.Contains(sBuilder.ToString) Then
+            If definitions.Contains(sBuilder.ToString) Then
                 Try
-                    Kill(Soubor.Text)
+                    Kill(Soubor)
                     MsgBox("The file is not secure and was deleted!", MsgBoxStyle.Information)
                 Catch ex As Exception
                     MsgBox("The file is not secure and could not be deleted!", MsgBoxStyle.Critical)
@@ -336,10 +332,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button7_Click_2(sender As Object, e As EventArgs)
-        Dim stra As New Label
-        stra.Text = "C:\"
-
-        For Each FileName As String In Directory.GetFiles(stra.Text, "*", SearchOption.AllDirectories) ' cyklus - vezme každý soubor v adresáři
+        For Each FileName As String In Directory.GetFiles("C:\", "*", SearchOption.AllDirectories) ' cyklus - vezme každý soubor v adresáři
             Dim Soubor As New FileInfo(FileName) ' vytvoří nový soubor s cestou k FileName
             ListBox1.Items.Add(Soubor.FullName) ' FullName - obsahuje i název složky, ve které se soubor nachází
         Next
@@ -349,8 +342,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button7_Click_3(sender As Object, e As EventArgs)
-        Dim stra As New Label
-        stra.Text = "C:\windows"
         files.Text = "0"
         total.Text = "0"
         detected.Text = "0"
@@ -359,7 +350,7 @@ Partial Public Class Form1
         ListBox1.Items.Clear()
 
 
-        For Each FileName As String In Directory.GetFiles(stra.Text, "*", SearchOption.AllDirectories) ' cyklus - vezme každý soubor v adresáři
+        For Each FileName As String In Directory.GetFiles("C:\windows", "*", SearchOption.AllDirectories) ' cyklus - vezme každý soubor v adresáři
             Dim Soubor As New FileInfo(FileName) ' vytvoří nový soubor s cestou k FileName
             ListBox1.Items.Add(Soubor.FullName) ' FullName - obsahuje i název složky, ve které se soubor nachází
         Next
@@ -428,10 +419,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button18_Click_5(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim readPolicy As TextBox = New TextBox
-        readPolicy.Text = getfilenameonly((ListBox1.Text))
+        Dim fileName As String = getfilenameonly(ListBox1.Text)
 
-        Dim myPath As String = Application.StartupPath + "\quarantine\" & readPolicy.Text & ".infected"
+        Dim myPath As String = Application.StartupPath + "\quarantine\" & fileName & ".infected"
 
         Try
 
@@ -444,7 +434,7 @@ Partial Public Class Form1
             MsgBox("Error!", MsgBoxStyle.Critical)
         End Try
 
-        ListBox1.Items.Remove((ListBox1.SelectedItem))
+        ListBox1.Items.Remove(ListBox1.SelectedItem)
         My.Settings.Save()
 
     End Sub
@@ -576,7 +566,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
-        Process.Start("explorer.exe", "/e,/select,""" & CStr(ListBox3.SelectedItem) & """")
+        Process.Start("explorer.exe", "/e,/select,""" & ListBox3.SelectedItem & """")
     End Sub
 
     Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
