@@ -109,22 +109,22 @@ Partial Public Class Form1
         End If
         Try
             Dim fileList As String() = IO.Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
-            For Each filr As String In fileList
-                ListBox1.Items.Add(filr)
-            Next filr
+            For Each foundFile As String In fileList
+                ListBox1.Items.Add(foundFile)
+            Next foundFile
 
             Dim Subfolders As String() = IO.Directory.GetDirectories(FolderBrowserDialog1.SelectedPath)
 
-            For Each folders As String In Subfolders
+            For Each folder As String In Subfolders
                 Try
-                    Dim filesInSubfolder As String() = IO.Directory.GetFiles(folders, "*", IO.SearchOption.AllDirectories)
+                    Dim filesInSubfolder As String() = IO.Directory.GetFiles(folder, "*", IO.SearchOption.AllDirectories)
                     For Each fil As String In filesInSubfolder
                         ListBox1.Items.Add(fil)
                     Next fil
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
-            Next folders
+            Next folder
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
